@@ -14,6 +14,15 @@ Module 五basCOM
     ''' </summary>
     Public gggbol As Boolean
     Public gggint As Integer
+    Public gggsng As Single
+    ''' <summary>
+    ''' Reading of one button's own colours in the colour dialog: 0 none, 1 armed, 2 reading.
+    ''' </summary>
+    Public gggDlgColor_BtnCurReading As Integer
+    ''' <summary>
+    ''' The owner of every dialog; the main form sets it.
+    ''' </summary>
+    Public gggAppMainForm As Form
     Public LastFontSize As Single
     Public DoubleNewLine As String = vbCrLf & vbCrLf
     Public ScratchText As String = ""
@@ -182,6 +191,17 @@ Module 五basCOM
         Return True
     End Function
 
+
+    ''' <summary>
+    ''' The beep given when a click or an entry is refused.
+    ''' </summary>
+    Public Sub AppfMyBeep()
+        Beep()
+    End Sub
+
+    Public Function 絶対パス_AppPathCurSubFolder(ByVal rSubFolder As String) As String
+        Return IO.Path.Combine(GetAppFolderPath(), rSubFolder)
+    End Function
 
     Public Function GetControlName(ByRef c As Control) As String
         If c Is Nothing Then Return ""

@@ -1482,7 +1482,7 @@ Public Class clsPatapata
             With mUserBoxTxt
                 .BackColor = mouseOverBtnGrp.BackColorUP
                 .ForeColor = mouseOverBtnGrp.ForeColorUP
-                Dim txt As String = Appf改行コード変換文(1, mouseOverBtnGrp.CellButtonText(ccIndex))
+                Dim txt As String = zzStrChgToVbCrLf(mouseOverBtnGrp.CellButtonText(ccIndex), False)
                 If .Text <> txt Then .Text = txt
             End With
 
@@ -1541,7 +1541,7 @@ Public Class clsPatapata
         If cell < 1 Or cell > btns.CellCount Then
             txt = ""
         Else
-            txt = Appf改行コード変換文(1, btns.CellButtonText(cell))
+            txt = zzStrChgToVbCrLf(btns.CellButtonText(cell), False)
         End If
 
         If mUserBoxLbl(LblIndex) IsNot Nothing Then
@@ -2484,19 +2484,19 @@ Public Class clsPatapata
                     ' together, so a swapped button keeps its look.
                     .mChanged = True
                     Dim ttt As String = .Cell(y).text
-                    Dim Xpopup As Boolean = .Cell(y).updn
+                    Dim Xpopup As Boolean = .Cell(y).IsUpDown
                     Dim CellColorIdx As Integer = .Cell(y).CellColorIdx
                     Dim cellvisible As Boolean = .Cell(y).CellVisible
                     Dim celenable As Boolean = .Cell(y).CellEnabled
 
                     .Cell(y).text = .Cell(x).text
-                    .Cell(y).updn = .Cell(x).updn
+                    .Cell(y).IsUpDown = .Cell(x).IsUpDown
                     .Cell(y).CellColorIdx = .Cell(x).CellColorIdx
                     .Cell(y).CellVisible = .Cell(x).CellVisible
                     .Cell(y).CellEnabled = .Cell(x).CellEnabled
 
                     .Cell(x).text = ttt
-                    .Cell(x).updn = Xpopup
+                    .Cell(x).IsUpDown = Xpopup
                     .Cell(x).CellColorIdx = CellColorIdx
                     .Cell(x).CellVisible = cellvisible
                     .Cell(x).CellEnabled = celenable
@@ -2897,7 +2897,7 @@ Public Class clsPatapata
         KUSER.CellButtonText(cell) = rNewText
         KUSER.Draw(cell)
         mPCTBOX.Refresh()
-        mUserBoxTxt.Text = Appf改行コード変換文(1, rNewText)
+        mUserBoxTxt.Text = zzStrChgToVbCrLf(rNewText, False)
     End Sub
 
     Private Sub DlgUserBtnTextAllSet_aaeイベント_FormClosed_の最後に呼び出しています() Handles DlgUserBtnTextAllSet.aaeイベント_FormClosed_の最後に呼び出しています

@@ -81,12 +81,12 @@ Public Class frmDlgIMEinput
                                 ' designer size.
                                 If s123.GetLength(0) = 5 Then
                                     Try
-                                        mBtnDefUB = Ⅹ数値範囲Int(0, 16777215, CInt(Val(s123(3))))
-                                        mBtnDefUF = Ⅹ数値範囲Int(0, 16777215, CInt(Val(s123(4))))
+                                        mBtnDefUB = ClampInt(0, 16777215, CInt(Val(s123(3))))
+                                        mBtnDefUF = ClampInt(0, 16777215, CInt(Val(s123(4))))
                                         ' Width and height are clamped to
                                         ' MinimumSize..MaximumSize, i.e. 400..2000.
-                                        Dim WD As Integer = Ⅹ数値範囲Int(MinimumSize.Width, MaximumSize.Width, CInt(Val(s123(1))))
-                                        Dim HT As Integer = Ⅹ数値範囲Int(MinimumSize.Height, MaximumSize.Height, CInt(Val(s123(2))))
+                                        Dim WD As Integer = ClampInt(MinimumSize.Width, MaximumSize.Width, CInt(Val(s123(1))))
+                                        Dim HT As Integer = ClampInt(MinimumSize.Height, MaximumSize.Height, CInt(Val(s123(2))))
                                         Me.SetBounds(0, 0, WD, HT, BoundsSpecified.Size)
                                     Catch ex As Exception
                                     End Try
@@ -114,7 +114,7 @@ Public Class frmDlgIMEinput
 
     Private Sub frmDlgIMEinput_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If zzAppIniFileOp(0) = False Then
-            gggbol = ⅩFormMove(1260, Me, False, 0, 0, 0, 0, 0, False, frmMain)
+            gggbol = MoveForm(1260, Me, False, 0, 0, 0, 0, 0, False, frmMain)
         End If
 
         Icon = frmMain.Icon
@@ -224,7 +224,7 @@ Public Class frmDlgIMEinput
         With lblMSG
             ' The help text's font size follows client height / 60, e.g. 532 gives about 8.9; 8
             ' and 72 are passed as limits.
-            gggsng = ⅩFontSizeChange(lblMSG, Me.ClientRectangle.Height / 60, 8, 72) '　フォントサイズ
+            gggsng = ChangeFontSize(lblMSG, Me.ClientRectangle.Height / 60, 8, 72) '　フォントサイズ
             .BringToFront()
         End With
 
@@ -267,8 +267,8 @@ Public Class frmDlgIMEinput
 
         With pctKEY
             ' The grid is built for an area clamped to 300..2000 in each direction.
-            Dim X As Integer = aagg数値範囲(300, 2000, .ClientRectangle.Width)
-            Dim Y As Integer = aagg数値範囲(300, 2000, .ClientRectangle.Height)
+            Dim X As Integer = ClampInt(300, 2000, .ClientRectangle.Width)
+            Dim Y As Integer = ClampInt(300, 2000, .ClientRectangle.Height)
 
             Kひらかな = New clsButtons(Kひらかなstr, pctKEY, False, 0, 0, X, Y, 10, 10, xyMargin, かなtext, TextLenMax)
 
@@ -326,7 +326,7 @@ Public Class frmDlgIMEinput
 
                 ' Cell 78 (ｂ, which edits lblKEY) takes mLblKeyONcolor, the same colour lblKEY
                 ' shows while it holds text.
-                gggbol = .CellColorExGetSet(1, 78, ⅩColor_to_INT(mLblKeyONcolor), 0, a左文字位置, a上文字位置, False)
+                gggbol = .CellColorExGetSet(1, 78, ColorToInt(mLblKeyONcolor), 0, a左文字位置, a上文字位置, False)
                 gggbol = .CellColorExGetSet(0, 60, a背景色, a文字色, a左文字位置, a上文字位置, False)
                 gggbol = .CellColorExGetSet(1, 70, a背景色, a文字色, a左文字位置, a上文字位置, False)
 
@@ -357,14 +357,14 @@ Public Class frmDlgIMEinput
                 End If ':  '直前と異なるなら取り込む
 
                 Dim ImgIn = .Image
-                If ⅩImage_サイズチェック_異なれば再作成_色で色りつぶす(ImgIn, Xx, Yy, ⅩColor_to_INT(.BackColor)) Then
+                If EnsureImageSizeAndFill(ImgIn, Xx, Yy, ColorToInt(.BackColor)) Then
 
                     .Image = ImgIn
 
                     ' Button pitch is the client size divided by the cell count, clamped to
                     ' 14..200. For example, 554 / 10 gives 55.
-                    Dim PICH_X As Integer = Ⅹ数値範囲Int(14, 200, pctKEY.ClientRectangle.Width \ Kひらかな.CellCountColumn)
-                    Dim PICH_Y As Integer = Ⅹ数値範囲Int(14, 200, pctKEY.ClientRectangle.Height \ Kひらかな.CellCountRow)
+                    Dim PICH_X As Integer = ClampInt(14, 200, pctKEY.ClientRectangle.Width \ Kひらかな.CellCountColumn)
+                    Dim PICH_Y As Integer = ClampInt(14, 200, pctKEY.ClientRectangle.Height \ Kひらかな.CellCountRow)
                     ' Drawing is turned off while the pitch changes, so the grid is drawn once at
                     ' the new size.
                     Kひらかな.DrawEnable = False
@@ -568,7 +568,7 @@ Public Class frmDlgIMEinput
 
         If op1_背景___op2_文字 = 1 Then '上色
             Dim ci(5) As Integer
-            gggbol = Ⅹ色GradationColors5(ccc, ci, 5)
+            gggbol = BuildColorGradient("RGB", ccc, 5, ci, 5)
             gggbol = Kひらかな.CellグループColor変更(1, ci(5), -1, -1, -1)
             gggbol = Kひらかな.CellグループColor変更(6, ci(3), -1, -1, -1)
             gggbol = Kひらかな.CellグループColor変更(76, ci(2), -1, -1, -1)

@@ -27,20 +27,20 @@ Public Class frmDlgIMEinputCOL
         If o色見本 Is Nothing Then
             o色見本 = New 五clsColorSetUa(wflg_o色見本Loading, Me, lblColorBoxSize, True,
                 五clsColorSetUa.EnmCboxMainPich.Pich3, 五clsColorSetUa.EnmGradationBoxSize.GBS3, 五clsColorSetUa.EnmCboxGradationType.g2, 五clsColorSetUa.EnmFrameWidth.FRMW3, 五clsColorSetUa.EnmOutSideLineWidth.OSLW3,
-                vbBlue, &HC0C0C0)
+                &HFF0000, &HC0C0C0)
         End If
 
         ' -1 means no current colour was passed in.
         If mCurColor <> -1 Then
             o色見本.UaColorBox_DoPropsChange(True, 五clsColorSetUa.EnmCboxMainPich.Pich4, mCurColor)
-            lblSMP.BackColor = ⅩColor_from_INT(mCurColor)
+            lblSMP.BackColor = ColorFromInt(mCurColor)
         End If
 
         If zzAppIniFileOp(0) = False Then
             If UserDlg Is Nothing Then
-                gggbol = ⅩFormMove(1220, Me) '呼びもと（所定の位置に配置）
+                gggbol = MoveForm(1220, Me) '呼びもと（所定の位置に配置）
             Else
-                gggbol = ⅩFormMove(1260, Me, , , , , , , , UserDlg) '呼びもと（所定の位置に配置）
+                gggbol = MoveForm(1260, Me, , , , , , , , UserDlg) '呼びもと（所定の位置に配置）
             End If
         Else
             ' Redraw the picker at the size restored from the settings.
@@ -61,7 +61,7 @@ Public Class frmDlgIMEinputCOL
 
         o色見本.CboxReSizeDraw(z色見本BOXサイズ, z色見本BOXサイズ)
 
-        qqqqq("frmDlgIMEinputCOL_ResizeEnd")
+        TraceMessage("frmDlgIMEinputCOL_ResizeEnd")
     End Sub
 
     Private Sub frmDlgIMEinputCOL_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
@@ -91,7 +91,7 @@ Public Class frmDlgIMEinputCOL
             ' Only the mouse-move or key-input mode updates the swatch; the colour reaches UserDlg
             ' only on mouse-up.
             If rChangeMode = 五clsColorSetUa.EnmColorChangeMode.マウス移動あるいはキー入力 Then
-                lblSMP.BackColor = ⅩColor_from_INT(rCurColor)
+                lblSMP.BackColor = ColorFromInt(rCurColor)
                 lblSMP.Refresh()
             End If
         End If
@@ -102,7 +102,7 @@ Public Class frmDlgIMEinputCOL
 
         If rCurMainColor >= 0 Then
             If rChangeMode = 五clsColorSetUa.EnmColorChangeMode.マウス移動あるいはキー入力 Then
-                lblSMP.BackColor = ⅩColor_from_INT(rCurMainColor)
+                lblSMP.BackColor = ColorFromInt(rCurMainColor)
                 lblSMP.Refresh()
             End If
         End If
@@ -122,7 +122,7 @@ Public Class frmDlgIMEinputCOL
         zOldMainColor = rCurMainColor
         zOldColor = rCurColor
 
-        lblSMP.BackColor = ⅩColor_from_INT(rCurColor)
+        lblSMP.BackColor = ColorFromInt(rCurColor)
 
         If UserDlg IsNot Nothing Then
             ' 1 sets the button face colour, 2 the button text colour.

@@ -150,11 +150,11 @@ Public Class frmOldVerBtnsSet
     End Sub
 
     Private Sub frmOldVerBtnsSet_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        qqqqq(Me.Name & "--frmOldVerBtnsSet_Load")
+        TraceMessage(Me.Name & "--frmOldVerBtnsSet_Load")
     End Sub
 
     Private Sub frmOldVerBtnsSet_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
-        qqqqq(Me.Name & "--frmOldVerBtnsSet_Disposed")
+        TraceMessage(Me.Name & "--frmOldVerBtnsSet_Disposed")
     End Sub
 
 
