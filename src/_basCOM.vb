@@ -23,6 +23,10 @@ Module 五basCOM
     ''' The owner of every dialog; the main form sets it.
     ''' </summary>
     Public gggAppMainForm As Form
+    ''' <summary>
+    ''' The settings file; the main form creates it at start and saves it when it closes.
+    ''' </summary>
+    Public gggAppIniFile As clsAppIniFile = Nothing
     Public LastFontSize As Single
     Public DoubleNewLine As String = vbCrLf & vbCrLf
     Public ScratchText As String = ""

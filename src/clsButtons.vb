@@ -80,6 +80,7 @@ Public Class clsButtons
 #Region "イベント"
     Public Event BtnMouseDown(ByRef wTipTextDoClose As Boolean, Index As Integer, BtnText As String)
     Public Event BtnClick(Index As Integer, BtnText As String)
+    Public Event BtnClickThisObj(ThisObj As clsButtons, Index As Integer, BtnText As String)
     Public Event BtnStaticClick(Index As Integer, BtnText As String)
     Public Event StaticStateChanged(Index As Integer, BtnText As String, UpFalse_DownTrue As Boolean, OnColorChgFromDlg As Boolean)
     Public Event StaticBtnClickInDownState(Index As Integer, BtnText As String)
@@ -981,6 +982,20 @@ Public Class clsButtons
         ' True when the cell uses any slot other than the default slot 1.
         Return mDT(index).CellColorIdx > 1
     End Function
+    ''' <summary>
+    ''' Recolours the colour slot the cell uses, so every cell on that slot changes; -1 keeps a
+    ''' value as it is.
+    ''' </summary>
+    Friend Function CellグループColor変更(index As Integer, UB As Integer, UF As Integer, DB As Integer, DF As Integer) As Boolean
+        If index < 1 Or index > mDTmax Then Return False
+        With mColors(ClampInt(1, cColorMax, mDT(index).CellColorIdx))
+            If UB <> -1 Then .UB = UB
+            If UF <> -1 Then .UF = UF
+            If DB <> -1 Then .DB = DB
+            If DF <> -1 Then .DF = DF
+        End With
+        Return True
+    End Function
 
     Public Shadows Property Enabled As Boolean
         Get
@@ -1386,6 +1401,7 @@ Public Class clsButtons
             If vbCrLf = BtnsText改行コードGetSet(0, n, 0, "") Then a = vbCrLf
 
             RaiseEvent BtnClick(n, a)
+            RaiseEvent BtnClickThisObj(Me, n, a)
 
         End If
         mPct.Refresh()
