@@ -1004,6 +1004,52 @@ Public Class clsPatapata
     End Function
 
     ''' <summary>
+    ''' Re-sets chosen groups from a settings text pasted from a saved Patapata.AppIni. Op 1
+    ''' captions the boxes: box 2k-1 is the colours and box 2k the texts of the k-th of the six
+    ''' groups whose texts PropertysRW keeps. Op 2 takes the line that holds the settings text
+    ''' (after its "key="), splits it as PropertysRW(0, …) does and applies only the checked
+    ''' sections from the same slots.
+    ''' </summary>
+    Friend Function 古いINIファイルからボタン群を設定Do(ByVal op1_Caption_op2_Do As Integer, ByVal rIniText As String, ByVal chkA() As CheckBox) As Boolean
+        Dim grp() As clsButtons = {Nothing, K編集, KABCD, KABCDBIG, Kひらかな, Kカタカナ, KUSER}
+        Dim grpName() As String = {"", K編集str, KABCDstr, KABCDBIGstr, Kひらかなstr, Kカタカナstr, KUSERstr}
+        Dim colorSlot() As Integer = {0, 4, 5, 6, 7, 8, 12}
+        Dim textSlot() As Integer = {0, 14, 15, 16, 17, 18, 20}
+        If op1_Caption_op2_Do = 1 Then
+            For k As Integer = 1 To 6
+                chkA(k * 2 - 1).Text = grpName(k) & " の色"
+                chkA(k * 2).Text = grpName(k) & " の文字"
+            Next
+            Return True
+        End If
+
+        Dim lines() As String = {""}
+        Dim m() As String = {""}
+        Dim cc As Integer = 0
+        For i As Integer = 1 To SplitToArray(ReplaceString(rIniText, vbCr, ""), vbLf, lines, False)
+            Dim cut As Integer = InStr(lines(i), cINIcutstr)
+            If cut > 0 Then
+                Dim eq As Integer = InStr(lines(i), "=")
+                cc = SplitToArray(IIf(eq > 0 And eq < cut, Mid(lines(i), eq + 1), lines(i)), cINIcutstr, m, False)
+                Exit For
+            End If
+        Next
+        ' The user texts in slot 20 are the last section re-set here.
+        If cc <= 19 Then
+            MsgBox("貼り付けたテキストに、設定データーが見つかりません。", MsgBoxStyle.Information)
+            Return False
+        End If
+        For k As Integer = 1 To 6
+            If chkA(k * 2 - 1).Checked Then ScratchText = grp(k).PropertysRW(0, m(colorSlot(k)))
+            If chkA(k * 2).Checked Then grp(k).AllButtonText = m(textSlot(k))
+            gggbol = grp(k).Draw(0)
+        Next
+        zzColorSet_mUserBoxTxt(KUSER.BackColorUP, KUSER.ForeColorUP)
+        mPCTBOX.Refresh()
+        Return True
+    End Function
+
+    ''' <summary>
     ''' Disables an "equal" button while its splitter already sits within ±5 % of where that button
     ''' would put it: half the width for left/right, 40 % of the height for up/down. Example: width
     ''' 800 gives centre 400, so the button is disabled for 380 &lt; distance &lt; 420.

@@ -57,8 +57,7 @@ Public Class frmDlgIMEinputCOL
         mFormOldWD = Me.Width
         mFormOldHT = Me.Height
 
-        ' The largest square that keeps the placeholder's left margin on the right and at the bottom.
-        Dim z色見本BOXサイズ As Integer = Math.Min(ClientSize.Width - lblColorBoxSize.Left * 2, ClientSize.Height - lblColorBoxSize.Top - lblColorBoxSize.Left)
+        Dim z色見本BOXサイズ As Integer = lblColorBoxSize.Left
 
         o色見本.CboxReSizeDraw(z色見本BOXサイズ, z色見本BOXサイズ)
 

@@ -110,8 +110,14 @@ Public Class 五clsColorSetUa
         Return True
     End Function
 
-    Public Sub CboxReSizeDraw(rWD As Integer, rHT As Integer)
-        mPct.Size = New Size(rWD, rHT)
+    ''' <summary>
+    ''' Redraws after the parent is resized: the picker keeps rRightMargin to the parent's right edge
+    ''' and rBottomMargin to its bottom edge.
+    ''' </summary>
+    Public Sub CboxReSizeDraw(rRightMargin As Integer, rBottomMargin As Integer)
+        With mPct
+            .Size = New Size(.Parent.ClientSize.Width - .Left - rRightMargin, .Parent.ClientSize.Height - .Top - rBottomMargin)
+        End With
         zzDraw()
     End Sub
 
