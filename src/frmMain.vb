@@ -37,6 +37,8 @@ Public Class frmMain
         End If
         gggbol = gggAppIniFile.aaAppIniFileOp_フォームサイズと位置だけ_共通処理(0, Me, cIniID)
 
+        ' clsPatapata draws on the picture box's image, resizing the one it finds.
+        PCTBOX.Image = New Bitmap(PCTBOX.Width, PCTBOX.Height)
         KBOX.aapReSizeCallOK = True
         gggbol = KBOX.PCTBOX_Resize(PCTBOX, BackColor, True)
         gggbol = KBOX.firstShow()
@@ -239,13 +241,11 @@ Public Class frmMain
 
 #Region " Called by the IME pad "
     ''' <summary>
-    ''' Types the reading into TBOX as keys, so an IME there can convert it, then stops.
+    ''' Types the reading into TBOX at the caret, once.
     ''' </summary>
     Private Sub IMEtimer_Tick(sender As Object, e As EventArgs) Handles IMEtimer.Tick
         IMEtimer.Enabled = False
-        If CurIMEinpText = "" Then Exit Sub
-        TBOX.Focus()
-        My.Computer.Keyboard.SendKeys(CurIMEinpText, True)
+        TBOX.SelectedText = CurIMEinpText
         CurIMEinpText = ""
     End Sub
 
