@@ -105,13 +105,15 @@ Module 五basCOM
 
 #Region "------ ShellExecute 関数 -------- "
 
+    ' The strings go in only (LPStr): a VB ByVal String is otherwise copied back, and under Mono
+    ' that copy throws on a path with non-ASCII characters.
     Public Declare Function ShellExecute Lib "shell32.dll" _
         Alias "ShellExecuteA" _
        (ByVal hwnd As Integer, _
-        ByVal lpOperation As String, _
-        ByVal lpFile As String, _
-        ByVal lpParameters As String, _
-        ByVal lpDirectory As String, _
+        <MarshalAs(UnmanagedType.LPStr)> ByVal lpOperation As String, _
+        <MarshalAs(UnmanagedType.LPStr)> ByVal lpFile As String, _
+        <MarshalAs(UnmanagedType.LPStr)> ByVal lpParameters As String, _
+        <MarshalAs(UnmanagedType.LPStr)> ByVal lpDirectory As String, _
         ByVal nShowCmd As Integer) As Integer
 
 #End Region
