@@ -1,5 +1,4 @@
 Imports Patapata
-Imports System.Linq
 
 ''' <summary>
 ''' The rules of 五basCOM that the settings text and the button texts rest on.
