@@ -42,6 +42,8 @@ Public Class frmMain
         KBOX.aapReSizeCallOK = True
         gggbol = KBOX.PCTBOX_Resize(PCTBOX, BackColor, True)
         gggbol = KBOX.firstShow()
+        ' The buttons write into the text box, so it holds the focus from the start.
+        ActiveControl = TBOX
     End Sub
 
     Private Sub frmMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing

@@ -1,5 +1,5 @@
 /* Stands in, under Mono on X11 and Linux, for the Win32 functions of src/_basCOM.vb that the jobs
- * reach: GetCursorPos and ScreenToClient (user32), GetWindowsDirectoryA (kernel32) and
+ * reach: GetCursorPos, ScreenToClient and SetRect (user32), GetWindowsDirectoryA (kernel32) and
  * ShellExecuteA (shell32). src/App.config maps them to win32stubs.so, which src/Patapata.vbproj
  * builds from this file. */
 #include <X11/Xlib.h>
@@ -11,6 +11,7 @@
 extern char **environ;
 
 typedef struct { int x, y; } POINTAPI;
+typedef struct { int left, top, right, bottom; } RECT;
 
 static Display *display(void)
 {
@@ -37,6 +38,16 @@ int ScreenToClient(int hwnd, POINTAPI *p)
     Window child;
     return d && XTranslateCoordinates(d, DefaultRootWindow(d), (Window)(unsigned int)hwnd,
                                       p->x, p->y, &p->x, &p->y, &child);
+}
+
+/* Fills a rectangle; MoveForm places every dialog through it. */
+int SetRect(RECT *r, int left, int top, int right, int bottom)
+{
+    r->left = left;
+    r->top = top;
+    r->right = right;
+    r->bottom = bottom;
+    return 1;
 }
 
 /* The folder of the desktop's opener stands for the Windows folder; ShellExecuteA knows the
