@@ -101,7 +101,7 @@ Public Class MainWindowTests
             MoveOverCell(f, "KUSER", 32)
             Assert.True(f.UserBoxPnl.Visible)
             Assert.Equal("#If DEBUG Then" & vbCrLf & "#Else" & vbCrLf & "#End If" & vbCrLf, f.UserBoxTxt.Text)
-            Assert.Equal(user.CellButtonText(42), f.UserBoxLbl11.Text)
+            Assert.Equal(ReplaceString(user.CellButtonText(42), "~", vbCrLf), f.UserBoxLbl11.Text)
 
             ' A drop lands on the cell under the pointer.
             Dim p As Point = f.PCTBOX.PointToScreen(CellPoint(user, 45))
@@ -117,10 +117,13 @@ Public Class MainWindowTests
     <Fact>
     Public Sub Menu_SetsTheWindowState_AndExitCloses()
         Dim f As frmMain = StartMain()
-        MenuClick(f, "■")
-        Assert.Equal(FormWindowState.Maximized, f.WindowState)
+        MenuClick(f, "▼")
+        WaitFor(Function() f.WindowState = FormWindowState.Minimized)
         MenuClick(f, "●")
-        Assert.Equal(FormWindowState.Normal, f.WindowState)
+        WaitFor(Function() f.WindowState = FormWindowState.Normal)
+        ' Mono reports a maximised window as normal, so its bounds tell.
+        MenuClick(f, "■")
+        WaitFor(Function() f.Width >= Screen.PrimaryScreen.WorkingArea.Width)
         MenuClick(f, "終了")
         Assert.True(f.IsDisposed)
         Assert.True(File.Exists(IniFile))
@@ -192,11 +195,7 @@ Public Class MainWindowTests
 
             Raise(pad.lblKEY, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
             Raise(pad.lblKEY, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
-            Dim t As Date = Now.AddSeconds(3)
-            Do While f.TBOX.Text = "" And Now < t
-                Pump()
-            Loop
-            Assert.Equal("かい", f.TBOX.Text)
+            WaitFor(Function() f.TBOX.Text = "かい")
             Assert.Equal("", pad.lblKEY.Text)
 
             ClickCell(f, "K編集", ed.CellIndex_By_CellText("IME"))

@@ -40,6 +40,19 @@ Friend Module Ui
         Next
     End Sub
 
+    ''' <summary>
+    ''' Lets the program run until the condition holds (the window manager and timers answer
+    ''' later), and fails after three seconds.
+    ''' </summary>
+    Friend Sub WaitFor(condition As Func(Of Boolean))
+        Dim t As Date = Now.AddSeconds(3)
+        Do Until condition()
+            Assert.True(Now < t, "timed out")
+            Pump()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
     Friend Function Field(o As Object, name As String) As Object
         Dim t As Type = o.GetType()
         Do
