@@ -118,4 +118,50 @@ Friend Module Ui
     Friend Function OpenForm(Of T As Form)() As T
         Return Application.OpenForms.OfType(Of T)().FirstOrDefault()
     End Function
+
+    ''' <summary>
+    ''' Calls open, which shows a modal form and returns when it closes. Meanwhile a timer hands the
+    ''' form that find gives, once shown, to work, and closes it if work left it open. A failure in
+    ''' work fails the test once open has returned.
+    ''' </summary>
+    Friend Sub Modal(open As Action, find As Func(Of Form), work As Action(Of Form))
+        Dim failure As Exception = Nothing
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                Dim d As Form = find()
+                                If d Is Nothing OrElse Not d.Visible Then Return
+                                tm.Stop()
+                                Try
+                                    work(d)
+                                Catch ex As Exception
+                                    failure = ex
+                                End Try
+                                If Not d.IsDisposed AndAlso d.Visible Then d.Close()
+                            End Sub
+        tm.Start()
+        Try
+            open()
+        Finally
+            tm.Dispose()
+        End Try
+        If failure IsNot Nothing Then Throw New Exception("In the modal form: " & failure.Message, failure)
+    End Sub
+
+    Friend Sub Modal(Of T As Form)(open As Action, work As Action(Of T))
+        Modal(open, Function() OpenForm(Of T)(), Sub(d) work(DirectCast(d, T)))
+    End Sub
+
+    ''' <summary>
+    ''' Answers the MsgBox that open shows (Mono's own form) with the button of that text, and
+    ''' returns its message; Nothing when none showed.
+    ''' </summary>
+    Friend Function AnswerMsgBox(open As Action, button As String) As String
+        Dim msg As String = Nothing
+        Modal(open, Function() Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(m) m.GetType().Name = "MessageBoxForm"),
+              Sub(m)
+                  msg = Field(m, "msgbox_text")
+                  m.Controls.OfType(Of Button)().First(Function(b) b.Text = button).PerformClick()
+              End Sub)
+        Return msg
+    End Function
 End Module
