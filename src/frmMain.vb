@@ -47,6 +47,10 @@ Public Class frmMain
     End Sub
 
     Private Sub frmMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+        ' Mono does not close the owned dialogs before their owner, so they keep their places here.
+        For Each dlg As Form In OwnedForms
+            dlg.Close()
+        Next
         Dim s() As String = {"", KBOX.PropertysRW(1, "")}
         gggbol = gggAppIniFile.OpenSaveStrAry(1, Name & " PropertysRW", Me, s)
         gggbol = gggAppIniFile.aaAppIniFileOp_フォームサイズと位置だけ_共通処理(1, Me, cIniID)

@@ -163,8 +163,11 @@ Public Class MainWindowTests
         f.Size = New Size(1080, 780)
         Group(f, "KUSER").CellButtonText(45) = "保存した~文"
         Group(f, "Kひらかな").ColorsAllSet(255, 65535, 255, 65535, True)
+        MenuClick(f, "フォントの設定")
         CloseMain(f)
         Assert.Contains("保存した~文", File.ReadAllText(IniFile))
+        ' A dialog still open at exit keeps its place too.
+        Assert.Contains("frmDlgListFont 固有の識別文=", File.ReadAllText(IniFile))
 
         f = StartMain(fresh:=False)
         Try
