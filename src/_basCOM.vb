@@ -227,7 +227,7 @@ Module 五basCOM
         Return My.Application.Info.AssemblyName & rドット付拡張子
     End Function
     Public Function GetAppExeTitle() As String
-        Dim s As String = ".EXE"
+        Dim s As String = ".exe"
         Return GetAppTitleWithSuffix(s)
     End Function
     ''' <summary>

@@ -1418,9 +1418,9 @@ Public Class clsPatapata
                 If DlgColorSet.aaボタンクリックできる状態です() = True Then
 
                 Else
-                    ' Reading mode 2 copies one cell's own colours into the dialog. A cell without
+                    ' An armed read copies one cell's own colours into the dialog. A cell without
                     ' its own colours beeps and reports back.
-                    If gggDlgColor_BtnCurReading = 2 Then
+                    If gggDlgColor_BtnCurReading <> 0 Then
                         If .CellColorExUsing(ccIndex) Then
                             Dim cc0 As Integer
                             Dim cc1 As Integer

@@ -104,8 +104,8 @@ Public Class frmDlgColorSet
 
     ''' <summary>
     ''' Clicking a button on the main window deactivates this dialog, so an armed read (1) moves to
-    ''' 2, the only state aaGet_CurRead_CurColors_個別色 accepts. Any other deactivation cancels the
-    ''' read and restores the read button.
+    ''' 2; aaGet_CurRead_CurColors_個別色 accepts either, as the click may come first. Any other
+    ''' deactivation cancels the read and restores the read button.
     ''' </summary>
     Private Sub frmDlgColorSet_Deactivate(sender As Object, e As EventArgs) Handles MyBase.Deactivate
         If gggDlgColor_BtnCurReading = 1 Then
@@ -312,7 +312,7 @@ Public Class frmDlgColorSet
     '個別色の読み込み
     Friend Function aaGet_CurRead_CurColors_個別色(ByRef rBackColorUP As Integer, ByRef rForeColorUP As Integer, ByRef rBackColorDN As Integer, ByRef rForeColorDN As Integer) As Boolean
         '個別色の読込
-        If gggDlgColor_BtnCurReading <> 2 Then
+        If gggDlgColor_BtnCurReading = 0 Then
             AppfMyBeep()
             gggDlgColor_BtnCurReading = 0 '個別色の読込をキャンセル
             lbl個別色読込.Visible = False

@@ -112,6 +112,7 @@ Partial Class frmMain
         Me.TBOX.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TBOX.Font = New System.Drawing.Font("メイリオ", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.TBOX.HideSelection = False
+        Me.TBOX.ImeMode = System.Windows.Forms.ImeMode.Off
         Me.TBOX.Location = New System.Drawing.Point(0, 0)
         Me.TBOX.Multiline = True
         Me.TBOX.Name = "TBOX"

@@ -10,15 +10,17 @@ Namespace My
         Inherits Microsoft.VisualBasic.Devices.Keyboard
 
         ''' <summary>
-        ''' "{DEL}" deletes in the focused text box of the active window, as the Delete key does:
-        ''' the selection, else the character (or the line break) after the caret.
+        ''' "{DEL}" deletes in the focused text box of the open form that holds the focus (else of
+        ''' the active window: under X11 activation comes later), as the Delete key does: the
+        ''' selection, else the character (or the line break) after the caret.
         ''' </summary>
         Public Shadows Sub SendKeys(keys As String, wait As Boolean)
             If keys <> "{DEL}" Then
                 MyBase.SendKeys(keys, wait)
                 Return
             End If
-            Dim c As Control = Form.ActiveForm
+            Dim c As Control = System.Windows.Forms.Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.ContainsFocus)
+            If c Is Nothing Then c = Form.ActiveForm
             Do While TypeOf c Is ContainerControl AndAlso DirectCast(c, ContainerControl).ActiveControl IsNot Nothing
                 c = DirectCast(c, ContainerControl).ActiveControl
             Loop

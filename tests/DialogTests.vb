@@ -173,7 +173,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub ColorSet_ReadsAGroupsColours_SetsThemOnAnother_AndColoursOneClickedButton()
+    Public Sub ColorSet_ReadsAGroupsColours_SetsThemOnAnother_AndColoursAndReadsOneClickedButton()
         Dim f As frmMain = StartMain()
         Try
             Dim abc As clsButtons = Group(f, "KABCD")
@@ -204,6 +204,12 @@ Public Class DialogTests
             Assert.Equal(ColorToInt(Color.Red), ub)
             Assert.False(abc.CellColorExUsing(6))
             Assert.Equal("", f.TBOX.Text)
+
+            ' One click on a button, after 個別設定の色を読み込む, reads that button's own colours.
+            d.lblSmpUP.BackColor = green
+            d.btn個別読込.PerformClick()
+            ClickCell(f, "KABCD", 5)
+            Assert.Equal(Color.Red.ToArgb(), d.lblSmpUP.BackColor.ToArgb())
         Finally
             CloseAll(f)
         End Try

@@ -130,7 +130,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub Menu_HandsTheHelpPageAndTheDictionaryFolderToTheOpener()
+    Public Sub Menu_HandsTheHelpPageAndTheDictionaryFolderToTheOpener_AndShowsTheExesDate()
         Dim dir As String = Path.Combine(Path.GetTempPath(), "patapata-opener")
         Directory.CreateDirectory(dir)
         Dim log As String = Path.Combine(dir, "log")
@@ -139,6 +139,8 @@ Public Class MainWindowTests
         If File.Exists(log) Then File.Delete(log)
         Dim oldPath As String = Environment.GetEnvironmentVariable("PATH")
         Environment.SetEnvironmentVariable("PATH", dir & ":" & oldPath)
+        Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Patapata.exe")
+        Dim exeDate As Date = File.GetLastWriteTime(exe)
         Dim f As frmMain = StartMain()
         Try
             MenuClick(f, "ヘルプ")
@@ -151,7 +153,12 @@ Public Class MainWindowTests
             Assert.Equal(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ヘルプファイル", "Patapataメインヘルプ.html"), lines(0))
             Assert.True(File.Exists(lines(0)))
             Assert.Equal(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "辞書"), lines(1).TrimEnd("/"c))
+
+            ' The version box gives the date of the running exe.
+            File.SetLastWriteTime(exe, #2/3/2001#)
+            Assert.Contains("(2001/02/03)", AnswerMsgBox(Sub() MenuClick(f, "バージョン情報"), "OK"))
         Finally
+            File.SetLastWriteTime(exe, exeDate)
             Environment.SetEnvironmentVariable("PATH", oldPath)
             CloseMain(f)
         End Try
@@ -174,6 +181,8 @@ Public Class MainWindowTests
             Assert.Equal(New Size(1080, 780), f.Size)
             Assert.Equal("保存した~文", Group(f, "KUSER").CellButtonText(45))
             Assert.Equal(ColorTranslator.FromWin32(255), Group(f, "Kひらかな").BackColorUP)
+            ' The edit box starts with the IME off, in its standard colours.
+            Assert.Equal(ColorFromInt(Field(Kbox(f), "mTBOXSTDc背")).ToArgb(), f.TBOX.BackColor.ToArgb())
         Finally
             CloseMain(f)
         End Try
@@ -187,6 +196,7 @@ Public Class MainWindowTests
             ClickCell(f, "K編集", ed.CellIndex_By_CellText("IME"))
             Dim pad As frmDlgIMEinput = OpenForm(Of frmDlgIMEinput)()
             Assert.True(pad.Visible)
+            Assert.Equal(ColorFromInt(Field(Kbox(f), "mTBOXIMEc背")).ToArgb(), f.TBOX.BackColor.ToArgb())
 
             Dim keys As clsButtons = Field(pad, "_Kひらかな")
             For Each cell As Integer In {11, 1, 78, 2}
@@ -201,8 +211,23 @@ Public Class MainWindowTests
             WaitFor(Function() f.TBOX.Text = "かい")
             Assert.Equal("", pad.lblKEY.Text)
 
+            ' The pad's Ｄ (cell 80) deletes after the caret in the edit box, again and again, also
+            ' while another window is still the active one, as after a click on the pad.
+            f.TBOX.SelectionStart = 0
+            Dim other As New Form
+            other.Show()
+            WaitFor(Function() Form.ActiveForm Is other)
+            Dim d As Point = CellPoint(keys, 80)
+            For Each left As String In {"い", ""}
+                Raise(pad.pctKEY, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, d.X, d.Y, 0))
+                Raise(pad.pctKEY, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, d.X, d.Y, 0))
+                WaitFor(Function() f.TBOX.Text = left)
+            Next
+            other.Close()
+
             ClickCell(f, "K編集", ed.CellIndex_By_CellText("IME"))
             Assert.False(pad.Visible)
+            Assert.Equal(ColorFromInt(Field(Kbox(f), "mTBOXSTDc背")).ToArgb(), f.TBOX.BackColor.ToArgb())
         Finally
             CloseMain(f)
         End Try
