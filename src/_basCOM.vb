@@ -455,7 +455,7 @@ Module 五basCOM
             gggbol = aaggFontStyle_FontProp_ExChange(1, style, rBold, rItalic, rUnderline, rStrikeout)
             gggbol = ChangeControlFontStyled(Cont, フォント名, フォントサイズ, style)
 
-            Return True
+            Return gggbol
         Catch ex As Exception
             MsgBox("ERROR in 五basCOM.Ⅹコントロールフォント変更()" & vbCrLf & ex.ToString)
         End Try
@@ -511,13 +511,13 @@ Module 五basCOM
         fsz = ClampFloat(7, 72, fsz)
 
         LastFontSize = ChangeFontSize(cont0, fsz)
-        LastFontSize = ChangeFontSize(cont1, fsz)
-        LastFontSize = ChangeFontSize(cont2, fsz)
-        LastFontSize = ChangeFontSize(cont3, fsz)
-        LastFontSize = ChangeFontSize(cont4, fsz)
-        LastFontSize = ChangeFontSize(cont5, fsz)
-        LastFontSize = ChangeFontSize(cont6, fsz)
-        LastFontSize = ChangeFontSize(cont7, fsz)
+        ChangeFontSize(cont1, fsz)
+        ChangeFontSize(cont2, fsz)
+        ChangeFontSize(cont3, fsz)
+        ChangeFontSize(cont4, fsz)
+        ChangeFontSize(cont5, fsz)
+        ChangeFontSize(cont6, fsz)
+        ChangeFontSize(cont7, fsz)
 
     End Sub
 
@@ -530,7 +530,7 @@ Module 五basCOM
         Try
             Dim 数値範囲内Sizeval As Single = ClampFloat(rSizeMin, rSizeMax, rNewSize)
             With cont
-                .Font = New Font(.Font.Name, rNewSize, .Font.Style, .Font.Unit)
+                .Font = New Font(.Font.Name, 数値範囲内Sizeval, .Font.Style, .Font.Unit)
             End With
             Return 数値範囲内Sizeval
         Catch ex As Exception
@@ -1422,8 +1422,8 @@ Module 五basCOM
     End Function
 
     ''' <summary>
-    ''' f is not quoted. d is quoted when it contains a space and no quote, and because d is ByRef
-    ''' the caller's variable receives the quoted form.
+    ''' f is quoted, so a space in its path starts no other program. d is quoted when it contains a
+    ''' space and no quote, and because d is ByRef the caller's variable receives the quoted form.
     ''' </summary>
     Public Function RunFileWithShell(ByRef f As String, ByRef d As String, _
                             Optional ByRef NoFindMsgTitleStr As String = "", Optional ByRef NoFindMsgDispStr As String = "") As Boolean
@@ -1432,7 +1432,7 @@ Module 五basCOM
         If InStr(d, " ") > 0 And InStr(d, """") = 0 Then
             d = QuoteString(d)
         End If
-        Dim task As String = Shell(f & " " & d, AppWinStyle.NormalFocus)
+        Dim task As String = Shell(QuoteString(f) & " " & d, AppWinStyle.NormalFocus)
         Return CBool(task <> "")
     End Function
     ''' <summary>
@@ -2225,7 +2225,7 @@ Module 五basCOM
         End If
         Dim i As Integer
         With lt.Items
-            For i = 0 To .Count - 1
+            For i = StartIndex To .Count - 1
                 s = .Item(i)
                 If NoCase Then
                     If UCase$(s) = w Then Exit For

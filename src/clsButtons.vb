@@ -551,10 +551,9 @@ Public Class clsButtons
         Return 0  '指定セルテキストは存在しない
     End Function
     Friend Function CellIndex_By_Column_Row_Base1(rColumnIndex_Base1 As Integer, rRowIndex_Base1 As Integer) As Integer
-        ' The range check uses column times row. The index runs row by row: 4 columns, column 2,
-        ' row 3 gives 10.
-        Dim i As Integer = rColumnIndex_Base1 * rRowIndex_Base1
-        If i < 1 Or i > mDTmax Then Return 0
+        ' The index runs row by row: 4 columns, column 2, row 3 gives 10.
+        Dim i As Integer = (rRowIndex_Base1 - 1) * mColumn + rColumnIndex_Base1
+        If rColumnIndex_Base1 < 1 Or rColumnIndex_Base1 > mColumn Or i < 1 Or i > mDTmax Then Return 0
         Return (rRowIndex_Base1 - 1) * mColumn + rColumnIndex_Base1
     End Function
 
@@ -936,8 +935,8 @@ Public Class clsButtons
                     ' fails.
                     a(mDT(i).CellColorIdx) = True
                 Next
-                ' Any slot that no cell uses, slot 1 included, is freed by setting it to -1.
-                For i = 1 To cColorMax
+                ' Any slot after the default slot 1 that no cell uses is freed by setting it to -1.
+                For i = 2 To cColorMax
                     If a(i) = False Then
                         With mColors(i)
                             .UB = -1 : .UF = -1 : .DB = -1 : .DF = -1
@@ -1163,7 +1162,7 @@ Public Class clsButtons
         End Set
     End Property
 
-    Friend Function FontGetSet(Get0_Set1 As Integer, rwFontName As String, rwFontSize As Single, rwBold As Boolean) As Boolean
+    Friend Function FontGetSet(Get0_Set1 As Integer, ByRef rwFontName As String, ByRef rwFontSize As Single, ByRef rwBold As Boolean) As Boolean
         '色々いじったら、たまに大文字と小文字のいかんで大きさが変わる不具合発生対応
         Try
 
@@ -1173,14 +1172,14 @@ Public Class clsButtons
                 Case 0
                     rwFontName = f.Name : rwFontSize = f.Size
                     rwBold = f.Bold
-                    Exit Function
+                    Return True
                 Case 1
             End Select
             Dim fn As String = rwFontName
             If fn = "" Then fn = mPct.Font.Name
             'フォントスタイルの決定
             Dim fs As FontStyle
-            fs = IIf(rwBold, FontStyle.Bold, FontStyle.Regular) Or f.Italic Or f.Underline
+            fs = IIf(rwBold, FontStyle.Bold, FontStyle.Regular) Or (f.Style And (FontStyle.Italic Or FontStyle.Underline))
             Dim ButtonHT As Integer = Math.Min(mDT(1).rcag.Width, mDT(1).rcag.Height)    '一つのボタンの高さ
 
             ' When no size is given, the size comes from the smaller side of cell 1 using integer
@@ -1235,6 +1234,7 @@ Public Class clsButtons
                 If chgIdx(i) Then gggbol = Draw(i)
             Next
         End If
+        Return OnIndex
     End Function
     Friend Function IsInSide(x As Integer, y As Integer) As Boolean
         If Visible = False Then Return False

@@ -120,6 +120,7 @@ Public Class clsPatapata
                 ' The key label becomes a child of the dictionary list so it is drawn over the
                 ' list; JiKeyLbl_TextChanged keeps it at 0,0, one item row high.
                 mJiKeyLblinListBox.Parent = mJiLISTBOX
+                Return True
         End Select
     End Function
     Friend Function AllContObjSetDelEX(ByVal Set_1_Del_0 As Integer,
@@ -1218,6 +1219,7 @@ Public Class clsPatapata
         Set(ByVal value As System.Drawing.Color)
             Dim i_value As Integer = ColorTranslator.ToWin32(value)
             If mForeColorMain = i_value Then Exit Property
+            mForeColorMain = i_value
 
             If mUserBoxPnl IsNot Nothing Then mUserBoxPnl.ForeColor = value
             If mPCTBOX IsNot Nothing Then mPCTBOX.TopLevelControl.ForeColor = value

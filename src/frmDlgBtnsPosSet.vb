@@ -118,11 +118,10 @@ Public Class frmDlgBtnsPosSet
 
             Me.Text = "ボタンの位置を変更"
             Me.Icon = rOwner.Icon
-            ' ShowDialog blocks until the dialog closes, so the lines below run only after
-            ' FormClosing has already raised the event with False.
-            Me.ShowDialog(rOwner)         'MODALで表示
-
+            ' ShowDialog blocks until the dialog closes, so the shown event is raised before it,
+            ' and FormClosing raises it with False.
             RaiseEvent aaeDlgWnd_ShowTrue_HideFalse(True)
+            Me.ShowDialog(rOwner)         'MODALで表示
 
         Catch ex As Exception
             MsgBox("ERROR in frmDlgBtnsPosSet.Dlg_LoadShow1()" & vbCrLf & ex.ToString)
@@ -155,7 +154,7 @@ Public Class frmDlgBtnsPosSet
                             "変更した状態を元に戻すには、複雑な作業が必要になる場合もあります。" & vbCrLf & vbCrLf &
                             "ヘルプファイルの " & Chr(32) & "[ ボタンの位置を変更 ]" & Chr(32) & " を参照してください。" & vbCrLf & vbCrLf &
                             "ボタンの位置を変更しますか？",
-                            vbCritical + vbOKCancel + vbDefaultButton2 + vbQuestion, "ボタンの位置を変更します") Then Exit Sub
+                            vbOKCancel + vbDefaultButton2 + vbQuestion, "ボタンの位置を変更します") Then Exit Sub
         With mUserPtr
             Dim gIndex As Integer = 0
             ' Reached only after the user confirms in the message box.

@@ -92,8 +92,9 @@ Public Class frmDlgColorSet
             gggDlgColor_BtnCurReading = 0
         Catch ex As Exception
             ShowInfoMessage("aaダイアログ_色とフォント設定_Show1()" & DoubleNewLine & ex.ToString)
+            mLoading = False
+            Return False
         End Try
-        ' Also reached after an exception, so the loading guard never stays set.
         mLoading = False
         Return True
     End Function

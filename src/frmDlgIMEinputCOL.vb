@@ -112,9 +112,9 @@ Public Class frmDlgIMEinputCOL
         If wflg_o色見本Loading Then Exit Sub
 
         ' Static locals keep the last colours pushed to UserDlg, so a mouse-up on the same colour
-        ' is not sent again. Both start at 0, so a first pick where both values are 0 is skipped.
-        Static zOldMainColor As Integer
-        Static zOldColor As Integer
+        ' is not sent again. Both start at -1, which is no colour, so the first pick is always sent.
+        Static zOldMainColor As Integer = -1
+        Static zOldColor As Integer = -1
 
         If zOldMainColor = rCurMainColor And zOldColor = rCurColor Then
             Exit Sub

@@ -151,7 +151,7 @@ Public Class frmDlgJishoEdit
                 With mJiList
                     Select Case Index
                         Case 0
-                            str = Mid$(mJiEditText.Text, 1, 100)
+                            str = Mid$(Trim(mJiEditText.Text), 1, 100)
                             ' Stored words never contain a line break or a comma: a line break
                             ' becomes "~" and a comma becomes "、".
                             str = ReplaceString(str, vbCrLf, "~")

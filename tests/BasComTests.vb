@@ -1,3 +1,4 @@
+Imports System.IO
 Imports Patapata
 
 ''' <summary>
@@ -37,6 +38,28 @@ Public Class BasComTests
         Assert.Equal(10, ClampInt(10, 0, 15))
         Assert.Equal(14, ClampInt(14, 100, 3))
         Assert.Equal(50, ClampInt(14, 100, 50))
+    End Sub
+
+    ''' <summary>
+    ''' An editor whose path holds a space is started itself, not the file named by the part of
+    ''' the path before the space.
+    ''' </summary>
+    <Fact>
+    Public Sub RunFileWithShell_StartsTheWholePathOfAnEditorWithASpace()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "patapata-shell")
+        Directory.CreateDirectory(Path.Combine(dir, "my editor"))
+        Dim log As String = Path.Combine(dir, "log")
+        If File.Exists(log) Then File.Delete(log)
+        For Each prog As String In {"my", "my editor/run"}
+            File.WriteAllText(Path.Combine(dir, prog), "#!/bin/sh" & vbLf & "echo '" & prog & "' >> " & log & vbLf)
+            Process.Start("chmod", "+x '" & Path.Combine(dir, prog) & "'").WaitForExit()
+        Next
+        Assert.True(RunFileWithShell(Path.Combine(dir, "my editor/run"), "doc.txt"))
+        For i As Integer = 1 To 50
+            If File.Exists(log) AndAlso File.ReadAllText(log).EndsWith(vbLf) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.Equal("my editor/run", File.ReadAllText(log).Trim())
     End Sub
 
 End Class

@@ -98,6 +98,9 @@ Public Class DialogTests
             Dim d As frmDlgStdBtnAllSet = OpenForm(Of frmDlgStdBtnAllSet)()
             Dim g As DataGridView = d.dgvボタン文字
             Assert.Equal("A", g.Rows(0).Cells(0).Value)
+            ' Column and row name a cell only inside the 10 × 10 grid.
+            Assert.Equal(23, abc.CellIndex_By_Column_Row_Base1(3, 3))
+            Assert.Equal(0, abc.CellIndex_By_Column_Row_Base1(3, 11))
             Assert.False(d.btn規定値に戻す.Enabled)
             g.Rows(0).Cells(1).Value = "Ω"
             Assert.Equal("Ω", abc.CellButtonText(2))
@@ -140,8 +143,11 @@ Public Class DialogTests
         Dim f As frmMain = StartMain()
         Try
             Dim abc As clsButtons = Group(f, "KABCD")
+            Dim shown As New List(Of Boolean)
             Modal(Of frmDlgBtnsPosSet)(Sub() MenuClick(f, "ボタンの位置を変更"),
                 Sub(d)
+                    ' Once open, the dialog tells only of its closing.
+                    AddHandler d.aaeDlgWnd_ShowTrue_HideFalse, Sub(ByRef s As Boolean) shown.Add(s)
                     Drag(d.PCT, CellPoint(abc, 1), CellPoint(abc, 2))
                     Assert.True(d.btnOK.Enabled)
                     Assert.Equal("A", abc.CellButtonText(1))
@@ -149,6 +155,7 @@ Public Class DialogTests
                 End Sub)
             Assert.Equal("B", abc.CellButtonText(1))
             Assert.Equal("A", abc.CellButtonText(2))
+            Assert.Equal({False}, shown)
         Finally
             CloseAll(f)
         End Try
@@ -229,6 +236,10 @@ Public Class DialogTests
 
             d.mnuすべてのボタン群に設定.PerformClick()
             Assert.Equal("DejaVu Sans Mono", f.PCTBOX.Font.Name)
+            ' A group hands its font back.
+            Dim name As String = "", size As Single, bold As Boolean = True
+            Assert.True(Group(f, "KABCD").FontGetSet(0, name, size, bold))
+            Assert.Equal({"DejaVu Sans Mono", f.PCTBOX.Font.Size.ToString(), "False"}, {name, size.ToString(), bold.ToString()})
         Finally
             CloseAll(f)
         End Try

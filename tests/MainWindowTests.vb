@@ -42,9 +42,12 @@ Public Class MainWindowTests
             Assert.Equal("AＡあア" & vbCrLf & vbCrLf, f.TBOX.Text)
 
             Dim w As Integer = Group(f, "KABCD").CellWidth
+            f.PCTBOX.Font = New Font(f.PCTBOX.Font, FontStyle.Italic)
             f.Width += 300
             Pump()
             Assert.True(Group(f, "KABCD").CellWidth > w)
+            ' The font is rebuilt at the new size in its own style.
+            Assert.Equal(FontStyle.Italic, f.PCTBOX.Font.Style)
         Finally
             CloseMain(f)
         End Try
