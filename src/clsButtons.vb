@@ -554,7 +554,7 @@ Public Class clsButtons
         ' The index runs row by row: 4 columns, column 2, row 3 gives 10.
         Dim i As Integer = (rRowIndex_Base1 - 1) * mColumn + rColumnIndex_Base1
         If rColumnIndex_Base1 < 1 Or rColumnIndex_Base1 > mColumn Or i < 1 Or i > mDTmax Then Return 0
-        Return (rRowIndex_Base1 - 1) * mColumn + rColumnIndex_Base1
+        Return i
     End Function
 
     Public ReadOnly Property CellCountColumn As Integer

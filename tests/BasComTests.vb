@@ -55,10 +55,7 @@ Public Class BasComTests
             Process.Start("chmod", "+x '" & Path.Combine(dir, prog) & "'").WaitForExit()
         Next
         Assert.True(RunFileWithShell(Path.Combine(dir, "my editor/run"), "doc.txt"))
-        For i As Integer = 1 To 50
-            If File.Exists(log) AndAlso File.ReadAllText(log).EndsWith(vbLf) Then Exit For
-            Threading.Thread.Sleep(100)
-        Next
+        WaitFor(Function() File.Exists(log) AndAlso File.ReadAllText(log).EndsWith(vbLf))
         Assert.Equal("my editor/run", File.ReadAllText(log).Trim())
     End Sub
 
