@@ -1,5 +1,5 @@
-/* Stands in, under Mono on X11 and Linux, for the Win32 functions of src/_basCOM.vb that the jobs
- * reach: GetCursorPos, ScreenToClient and SetRect (user32), GetWindowsDirectoryA (kernel32) and
+/* Stands in, under Mono on X11 and Linux, for the Win32 functions of src/_basCOM.vb that the program
+ * reaches: GetCursorPos, ScreenToClient and SetRect (user32), GetWindowsDirectoryA (kernel32) and
  * ShellExecuteA (shell32). src/App.config maps them to win32stubs.so, which src/Patapata.vbproj
  * builds from this file. */
 #include <X11/Xlib.h>

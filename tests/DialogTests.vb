@@ -2,7 +2,7 @@ Imports System.IO
 Imports Patapata
 
 ''' <summary>
-''' Jobs of the ● menu's dialogs: user button texts one at a time and all at once, the standard
+''' The ● menu's dialogs: user button texts one at a time and all at once, the standard
 ''' groups, button positions, colours, fonts; and the re-set of groups from an old settings text.
 ''' </summary>
 Public Class DialogTests

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Patapata
 
 ''' <summary>
-''' Jobs of the dictionary side: dictionary mode with its history, dictionary editing, kanji mode.
+''' The dictionary side: dictionary mode with its history, dictionary editing, kanji mode.
 ''' The words are those of the shipped dictionary (辞書\あ.txt).
 ''' </summary>
 Public Class DictionaryTests

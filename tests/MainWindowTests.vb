@@ -2,7 +2,7 @@ Imports System.IO
 Imports Patapata
 
 ''' <summary>
-''' Jobs that start in the main window: start, character buttons, edit row, user buttons, the
+''' What starts in the main window: start, character buttons, edit row, user buttons, the
 ''' window menu, the menu's folder and help items, settings kept across starts, the IME pad.
 ''' </summary>
 Public Class MainWindowTests
