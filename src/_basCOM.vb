@@ -54,7 +54,7 @@ Module 五basCOM
 
     Public Const gcoMsDown As Integer = 1300
     Public Const gcoMsMove As Integer = 1310
-    Public Const MouseUpCode As Integer = 1320
+    Public Const gcoMsUp As Integer = 1320
 
 #End Region
 
@@ -1129,7 +1129,7 @@ Module 五basCOM
         If gcoMsDown_gcoMsUp = gcoMsDown Then
             Return CheckMouseSequence(gcoMsDown, btn, x, y, moveShift, moveShift, upShift, upShift, isMoveDownToUp)
         Else
-            Return CheckMouseSequence(MouseUpCode, btn, x, y, moveShift, moveShift, upShift, upShift, isMoveDownToUp)
+            Return CheckMouseSequence(gcoMsUp, btn, x, y, moveShift, moveShift, upShift, upShift, isMoveDownToUp)
         End If
     End Function
 
@@ -1169,7 +1169,7 @@ Module 五basCOM
                 gm_mouseService_MoveX = X
                 gm_mouseService_MoveY = Y
                 Return r
-            ElseIf MouseUpCode = gcoMsDown_gcoMsMove_gcoMsUp Then
+            ElseIf gcoMsUp = gcoMsDown_gcoMsMove_gcoMsUp Then
                 ' A release within UpShift pixels of the press point counts as a click and returns
                 ' True. A release further away sets wIsMoveDownToUp and returns False. Example
                 ' with shifts of 3: a press at (10,10) and a release at (13,12) is a click, but a
@@ -1351,7 +1351,7 @@ Module 五basCOM
         Dim DocFileCheck As Boolean = False
 
         Try
-            Dim exeFere As String
+            Dim exeFile As String
             Dim srcFile As String = DocFile
             Dim d As String
             If opIndex = 4 And FileExists(srcFile) = True Then
@@ -1380,22 +1380,22 @@ Module 五basCOM
                                 Return True
                             Case False
                                 If ShellExecute(hwnd, "open", srcFile, "", "", SW_SHOW) <= 32 Then
-                                    exeFere = FindAssociatedExe(srcFile)
+                                    exeFile = FindAssociatedExe(srcFile)
 
-                                    Return RunFileWithShell(exeFere, srcFile, NoFindMsgTitleStr, NoFindMsgDispStr)
+                                    Return RunFileWithShell(exeFile, srcFile, NoFindMsgTitleStr, NoFindMsgDispStr)
                                 End If
                                 Return True
                         End Select
                     Case 1, 2, 3, 5
-                        exeFere = ""
+                        exeFile = ""
                         Select Case opIndex
-                            Case 1 : exeFere = UserEditer  ' ユーザーエディター =1
-                            Case 2 : exeFere = GetWordPadPath()
-                            Case 3 : exeFere = AppendPathSeparator(GetWindowsFolderPath(), "\") & "notepad.exe"
-                            Case 5 : exeFere = "c:\WINDOWS\system32\mspaint.exe"
+                            Case 1 : exeFile = UserEditer  ' ユーザーエディター =1
+                            Case 2 : exeFile = GetWordPadPath()
+                            Case 3 : exeFile = AppendPathSeparator(GetWindowsFolderPath(), "\") & "notepad.exe"
+                            Case 5 : exeFile = "c:\WINDOWS\system32\mspaint.exe"
                         End Select
-                        If exeFere = "" Then Return False
-                        Return RunFileWithShell(exeFere, srcFile, NoFindMsgTitleStr, NoFindMsgDispStr)
+                        If exeFile = "" Then Return False
+                        Return RunFileWithShell(exeFile, srcFile, NoFindMsgTitleStr, NoFindMsgDispStr)
                     Case Else
                         Return False
                 End Select

@@ -233,13 +233,13 @@ Public Class clsButtons
         For i = 1 To mDTmax
             Dim Index As Integer = i - 1
             Dim r, c As Integer
-            ' c is the row and r the column, counted from zero. With 4 columns, cell 6 has Index
+            ' r is the row and c the column, counted from zero. With 4 columns, cell 6 has Index
             ' 5, so row 1, column 1.
-            c = Index \ mColumn : r = Index - (c * mColumn)
+            r = Index \ mColumn : c = Index - (r * mColumn)
 
             With mDT(i).rcag
-                .X = mLEFT + r * ax
-                .Y = mTOP + c * ay
+                .X = mLEFT + c * ax
+                .Y = mTOP + r * ay
                 .Width = WD : .Height = HT
             End With
         Next

@@ -187,7 +187,7 @@ Public Class clsPatapata
         Dim 区切り As String = "|,.|"
         Dim 標準 As Integer = 60
         Dim スペース割合 As Single = 5 / 100
-        Dim ボタンテキストMaxLen As Integer = 50
+        Dim フォントサイズPercent As Integer = 50
         Dim s As String = ""
 
         '-----------------------------------------------------------------------------------------------------
@@ -209,7 +209,7 @@ Public Class clsPatapata
 
         ' 20 columns by 1 row, one cell per caption in s. Captions are found again by their text
         ' (CellIndex_By_CellText), so the "○" entry is the ED上下等しい button and ED左右等しい is "○.".
-        K編集 = New clsButtons(K編集str, PCTBOX, False, 20, 20, 1000, 30, 20, 1, スペース割合, s, ボタンテキストMaxLen)
+        K編集 = New clsButtons(K編集str, PCTBOX, False, 20, 20, 1000, 30, 20, 1, スペース割合, s, フォントサイズPercent)
         With K編集
             .New_ExDataSet(True, 4, True, 57533, 10485760, 57533, 10485760)
         End With
@@ -419,7 +419,7 @@ Public Class clsPatapata
 
         ' 10 columns by 20 rows = 200 user cells. When such a text is inserted, "~" becomes a line
         ' break (zzStrChgToVbCrLf); "@" is inserted as written.
-        KUSER = New clsButtons(KUSERstr, PCTBOX, False, 20, 標準, 300, 600, 10, 20, スペース割合, s, ボタンテキストMaxLen)
+        KUSER = New clsButtons(KUSERstr, PCTBOX, False, 20, 標準, 300, 600, 10, 20, スペース割合, s, フォントサイズPercent)
         With KUSER
             .New_ExDataSet(False, 4, True, 9830346, 0, 9830346, 0)
             ' Cells 100 and 200 get the line-break marker character. MouseDown and the position
@@ -449,7 +449,7 @@ Public Class clsPatapata
         s &= "?!#$%&\| ▼"
         ' Kept as the default restored when the standard-button dialog asks for the defaults.
         mABCD半角TextsDEF = s
-        KABCD = New clsButtons(KABCDstr, PCTBOX, False, 700, 標準 + 300, 210, 300, 10, 10, スペース割合, s, ボタンテキストMaxLen)
+        KABCD = New clsButtons(KABCDstr, PCTBOX, False, 700, 標準 + 300, 210, 300, 10, 10, スペース割合, s, フォントサイズPercent)
         With KABCD
             .New_ExDataSet(True, 4, True, 16758197, 0, 16758197, 0)
             ScratchText = .BtnsText改行コードGetSet(1, 0, 100, c改行コード文字)
@@ -467,7 +467,7 @@ Public Class clsPatapata
         s &= "０１２３４５６７８９"
         s &= "＜＞≦≧／＼§￥＆▼"
         mABCD全角TextsDEF = s
-        KABCDBIG = New clsButtons(KABCDBIGstr, PCTBOX, False, 700, 標準, 210, 300, 10, 10, スペース割合, s, ボタンテキストMaxLen)
+        KABCDBIG = New clsButtons(KABCDBIGstr, PCTBOX, False, 700, 標準, 210, 300, 10, 10, スペース割合, s, フォントサイズPercent)
         With KABCDBIG
             .New_ExDataSet(True, 4, True, 16759884, 0, 16759884, 0)
             ScratchText = .BtnsText改行コードGetSet(1, 0, 100, c改行コード文字)
@@ -485,7 +485,7 @@ Public Class clsPatapata
         s &= "やゆよゃゅょ←→！？"
         s &= "わをんっゎー～、。▼"
         mひらかなTextsDEF = s
-        Kひらかな = New clsButtons(Kひらかなstr, PCTBOX, False, 400, 標準, 300, 300, 10, 10, スペース割合, s, ボタンテキストMaxLen)
+        Kひらかな = New clsButtons(Kひらかなstr, PCTBOX, False, 400, 標準, 300, 300, 10, 10, スペース割合, s, フォントサイズPercent)
         With Kひらかな
             .New_ExDataSet(True, 4, True, 10543359, 0, 10543359, 0)
             ScratchText = .BtnsText改行コードGetSet(1, 0, 100, c改行コード文字)
@@ -503,7 +503,7 @@ Public Class clsPatapata
         s &= "ヤユヨャュョヵヶ！？"
         s &= "ワヲンッヮー～、。▼"
         mカタカナTextsDEF = s
-        Kカタカナ = New clsButtons(Kカタカナstr, PCTBOX, False, 400, 標準, 300, 300, 10, 10, スペース割合, s, ボタンテキストMaxLen)
+        Kカタカナ = New clsButtons(Kカタカナstr, PCTBOX, False, 400, 標準, 300, 300, 10, 10, スペース割合, s, フォントサイズPercent)
         With Kカタカナ
             .New_ExDataSet(True, 4, True, 6356800, 0, 6356800, 0)
             ScratchText = .BtnsText改行コードGetSet(1, 0, 100, c改行コード文字)
@@ -511,7 +511,7 @@ Public Class clsPatapata
 
         ' Cell 1 selects dictionary mode, cell 2 kanji mode.
         s = "辞" & 区切り & "漢" & 区切り
-        K辞書漢字CHG = New clsButtons(K辞書漢字CHGstr, PCTBOX, True, 120, 標準, 80, 30, 2, 1, スペース割合, s, ボタンテキストMaxLen)
+        K辞書漢字CHG = New clsButtons(K辞書漢字CHGstr, PCTBOX, True, 120, 標準, 80, 30, 2, 1, スペース割合, s, フォントサイズPercent)
         With K辞書漢字CHG
             .New_ExDataSet(True, 4, False, 16416, 12648447, 4194559, 12648447)
         End With
@@ -521,7 +521,7 @@ Public Class clsPatapata
         ' hidden in PCTBOX_Resize.
         s &= "あいうえおかきくけこさしすせそたちつてとなにぬねのはひふへほまみむめもらりるれろやゆよわをんー***"
         s &= "ぁぃぅぇぉがぎぐげござじずぜぞだぢづでどばびぶべぼぱぴぷぺぽゃゅょゎっ"
-        K辞書 = New clsButtons(K辞書str, PCTBOX, False, 120, 標準 + 80, 150, 600, 5, 17, スペース割合, s, ボタンテキストMaxLen)
+        K辞書 = New clsButtons(K辞書str, PCTBOX, False, 120, 標準 + 80, 150, 600, 5, 17, スペース割合, s, フォントサイズPercent)
         With K辞書
             .New_ExDataSet(True, 4, True, 14745599, 10493952, 14745599, 10493952)
             .Visible = True
@@ -531,7 +531,7 @@ Public Class clsPatapata
         ' 44 katakana keys in a 5 by 9 grid (45 cells); cell 45 is empty and hidden. c漢字団KEYs
         ' holds the same 44 keys.
         s &= "アイウエオカキクケコサシスセソタチツテトナニヌネノハヒフヘホマミムメモラリルレロヤユヨワ"
-        K漢字 = New clsButtons(K漢字str, PCTBOX, False, 120, 標準 + 80, 150, 600, 5, 9, スペース割合, s, ボタンテキストMaxLen)
+        K漢字 = New clsButtons(K漢字str, PCTBOX, False, 120, 標準 + 80, 150, 600, 5, 9, スペース割合, s, フォントサイズPercent)
         With K漢字
             .New_ExDataSet(True, 4, True, 4251808, 14680064, 4251808, 14680064)
             .Visible = False
@@ -1296,13 +1296,13 @@ Public Class clsPatapata
         If Not aap選択枠Show Then Exit Sub
         Dim ttt As String = ""
 
-        Dim XXXXX_ As clsButtons
-        XXXXX_ = zzButtonsObj(BtnsKey, ttt)
-        If XXXXX_ Is Nothing Then
+        Dim btns As clsButtons
+        btns = zzButtonsObj(BtnsKey, ttt)
+        If btns Is Nothing Then
             Exit Sub
         End If
 
-        With XXXXX_
+        With btns
             If DlgStdBtnAllSet IsNot Nothing Then
                 If CellX = 0 Then
                     If Not DlgStdBtnAllSet.CurCellIndex_Column_Row_Base0(CellX, CellY) Then
@@ -1610,7 +1610,7 @@ Public Class clsPatapata
             '==================================================
             If mPCTBOX_MouseRightDown And
                 e.Button = System.Windows.Forms.MouseButtons.Right Then
-                Dim sdfsdf As Boolean = True
+                Dim 改行を入力 As Boolean = True
 
                 If mMoseDown現在 Is K編集 Then
 
@@ -1625,10 +1625,10 @@ Public Class clsPatapata
                 ElseIf mMoseDown現在 Is KUSER Then
 
                 Else
-                    sdfsdf = False
+                    改行を入力 = False
 
                 End If
-                If sdfsdf Then
+                If 改行を入力 Then
                     mTBOX.SelectedText = vbCrLf
                 End If
 
@@ -1829,9 +1829,9 @@ Public Class clsPatapata
                     Try
                         With mSPRTUP
                             Dim S_width As Single = .ClientRectangle.Width
-                            Dim asdfasdf As Single = .SplitterDistance / S_width
+                            Dim 位置割合 As Single = .SplitterDistance / S_width
                             ' At or left of centre jumps to 80 %, otherwise to 20 %.
-                            Select Case asdfasdf
+                            Select Case 位置割合
                                 Case Is <= 0.5
                                     .SplitterDistance = S_width * 0.8
                                 Case Else
@@ -1853,14 +1853,14 @@ Public Class clsPatapata
                 Case ED上下ズーム
                     Try
                         With mSPRT
-                            Dim S_width As Single = .ClientRectangle.Height
-                            Dim asdfasdf As Single = .SplitterDistance / S_width
+                            Dim S_height As Single = .ClientRectangle.Height
+                            Dim 位置割合 As Single = .SplitterDistance / S_height
                             ' At or above the 40 % mark jumps to 55 %, otherwise to 20 %.
-                            Select Case asdfasdf
+                            Select Case 位置割合
                                 Case Is <= 0.4
-                                    .SplitterDistance = S_width * 0.55
+                                    .SplitterDistance = S_height * 0.55
                                 Case Else
-                                    .SplitterDistance = S_width * 0.2
+                                    .SplitterDistance = S_height * 0.2
                             End Select
                         End With
                     Catch ex As Exception

@@ -132,15 +132,15 @@ Public Class frmDlgBtnsPosSet
     ''' Raised from FormClosed, after the FormClosing event.
     ''' </summary>
     Public Event aaeイベント_FormClosed_の最後に呼び出しています()
-    Private Sub frmDlgStdBtnAllSet_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub frmDlgBtnsPosSet_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         RaiseEvent aaeDlgWnd_ShowTrue_HideFalse(False)
     End Sub
-    Private Sub frmDlgStdBtnAllSet_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub frmDlgBtnsPosSet_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         RaiseEvent aaeイベント_FormClosed_の最後に呼び出しています()
     End Sub
 
 
-    Private Sub frmDlgStdBtnAllSet_Disposed(sender As Object, e As EventArgs) Handles MyBase.Disposed
+    Private Sub frmDlgBtnsPosSet_Disposed(sender As Object, e As EventArgs) Handles MyBase.Disposed
     End Sub
 
     Private Sub btnCAN_Click(sender As Object, e As EventArgs) Handles btnCAN.Click

@@ -238,7 +238,7 @@ Public Class frmDlgIMEinput
     Private Function MakeKey() As Boolean
 
         Const xyMargin As Single = 0.05
-        Const TextLenMax = 50
+        Const FontSizePercent = 50
 
         カナtext = ""
         カナtext &= "アイウエオァィゥェォ"
@@ -270,7 +270,7 @@ Public Class frmDlgIMEinput
             Dim X As Integer = ClampInt(300, 2000, .ClientRectangle.Width)
             Dim Y As Integer = ClampInt(300, 2000, .ClientRectangle.Height)
 
-            Kひらかな = New clsButtons(Kひらかなstr, pctKEY, False, 0, 0, X, Y, 10, 10, xyMargin, かなtext, TextLenMax)
+            Kひらかな = New clsButtons(Kひらかなstr, pctKEY, False, 0, 0, X, Y, 10, 10, xyMargin, かなtext, FontSizePercent)
 
             With Kひらかな
                 .New_ExDataSet(True, 4, True, 10543359, 0, 10543359, 0)

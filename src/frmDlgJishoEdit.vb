@@ -140,12 +140,12 @@ Public Class frmDlgJishoEdit
         Dim str As String
         Select Case Index
             Case 0, 1
-                Dim bSub As Boolean
                 Dim bAdd As Boolean
-                zKbxTipTxtTextCheck(bSub, bAdd)
+                Dim bDel As Boolean
+                zKbxTipTxtTextCheck(bAdd, bDel)
                 ' Index 0 needs the first flag and index 1 the second; otherwise it beeps and the
                 ' editor stays open.
-                If Index = 0 And Not bSub Or Index = 1 And Not bAdd Then
+                If Index = 0 And Not bAdd Or Index = 1 And Not bDel Then
                     GoTo L0
                 End If
                 With mJiList
@@ -182,11 +182,11 @@ L3:
     Private Sub mJiEditText_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mJiEditText.TextChanged
         ' sender・e は使用しませんでした
         If mJiEditText.Visible Then
-            Dim bSub As Boolean
             Dim bAdd As Boolean
-            zKbxTipTxtTextCheck(bSub, bAdd)
-            mJiEditBtnADD.Enabled = bSub
-            mJiEditBtnDEL.Enabled = bAdd
+            Dim bDel As Boolean
+            zKbxTipTxtTextCheck(bAdd, bDel)
+            mJiEditBtnADD.Enabled = bAdd
+            mJiEditBtnDEL.Enabled = bDel
             If mJiEditText.ImeMode <> ImeMode.Off Then
                 If mJiEditBtnADD.Enabled Then
                     mJiEditBtnADD.Focus()
