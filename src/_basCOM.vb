@@ -35,10 +35,7 @@ Module 五basCOM
     Public Const gggDayTimeFormat_yyyyMMddHHmmss As String = "yyyyMMddHHmmss"
 
 #Region "定数 指示、通知、分類等の数値 "
-    ''' <summary>
-    ''' &amp;H4B0 is 1200, the code MoveForm treats as "set size and position".
-    ''' </summary>
-    Public Const gcoフォームのサイズと位置を設定 As Integer = &H4B0
+    Public Const gcoフォームのサイズと位置を設定 As Integer = 1200
 
     Public Const gcoフォームをスクリーン内に移動 As Integer = 1210
     Public Const gcoフォームをスクリーン中心に移動 As Integer = 1220

@@ -184,7 +184,7 @@ Public Class clsButtons
         ' through 10.
         If id1 = mDTmax Then
             For i = 1 To mDTmax
-                mDT(i).CellColorIdx = Math.Min(10, Math.Max(1, Val(aryS(i))))
+                mDT(i).CellColorIdx = Math.Min(cColorMax, Math.Max(1, Val(aryS(i))))
             Next
         End If
         Return True
@@ -1294,7 +1294,7 @@ Public Class clsButtons
         If mCellColorSetEnabled = False And e.Button = MouseButtons.Right Then '右クリックイベント 
 
 
-            gggbol = CheckMouseEvent(1300, e)
+            gggbol = CheckMouseEvent(gcoMsDown, e)
             Exit Sub
         End If
         If e.Button <> MouseButtons.Left Then Exit Sub

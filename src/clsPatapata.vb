@@ -193,7 +193,7 @@ Public Class clsPatapata
         '-----------------------------------------------------------------------------------------------------
         s = EDIME + 区切り + EDBS + 区切り + EDDEL + 区切り +
             EDコピー + 区切り + EDクリア + 区切り +
-            "←" + 区切り + "→" + 区切り + EDRET + 区切り +
+            EDBack + 区切り + EDNext + 区切り + EDRET + 区切り +
             "半角" + 区切り +
             "全角" + 区切り +
             "'" + 区切り +
@@ -204,7 +204,7 @@ Public Class clsPatapata
             ")" + 区切り +
             ED左右等しい + 区切り +
             ED左右ズーム + 区切り +
-            "○" + 区切り +
+            ED上下等しい + 区切り +
             ED上下ズーム + 区切り
 
         ' 20 columns by 1 row, one cell per caption in s. Captions are found again by their text
@@ -1796,11 +1796,11 @@ Public Class clsPatapata
                     mTBOX.Focus()
                     My.Computer.Keyboard.SendKeys("{DEL}", True)
 
-                Case "←"
+                Case EDBack
                     mTBOX.Focus()
                     My.Computer.Keyboard.SendKeys("{LEFT}", True)
 
-                Case "→"
+                Case EDNext
                     mTBOX.Focus()
                     My.Computer.Keyboard.SendKeys("{RIGHT}", True)
 
@@ -2071,8 +2071,8 @@ Public Class clsPatapata
             .CellEnabledByIndex(.CellIndex_By_CellText(EDDEL)) = (mTBOX.SelectionLength > 0)
             .CellEnabledByIndex(.CellIndex_By_CellText(EDコピー)) = hasText
             .CellEnabledByIndex(.CellIndex_By_CellText(EDクリア)) = hasText
-            .CellEnabledByIndex(.CellIndex_By_CellText("←")) = (selStart > 0)
-            .CellEnabledByIndex(.CellIndex_By_CellText("→")) = (selStart < txtLen)
+            .CellEnabledByIndex(.CellIndex_By_CellText(EDBack)) = (selStart > 0)
+            .CellEnabledByIndex(.CellIndex_By_CellText(EDNext)) = (selStart < txtLen)
         End With
 
         K編集.Draw(0)
@@ -2715,7 +2715,7 @@ Public Class clsPatapata
         If DlgUserBtnTextSet Is Nothing Then
             DlgUserBtnTextSet = New frmDlgUserBtnOneSet
             gggbol = aaUserKeyCurColorGET(BColor, FColor)
-            DlgUserBtnTextSet.aaユーザーテキストを設定_Show0(gggAppMainForm, 500, BColor, FColor)
+            DlgUserBtnTextSet.aaユーザーテキストを設定_Show0(gggAppMainForm, clsButtons.cボタンテキストMax, BColor, FColor)
         End If
     End Sub
     Private Sub ユーザーボタン文字をまとめて設定_Click(sender As Object, e As EventArgs)
@@ -2724,8 +2724,7 @@ Public Class clsPatapata
             DlgUserBtnTextAllSet = New frmDlgUserBtnAllSet
 
             Dim DefBtnMsg改行あり As String = "|,.|"
-            Dim Allstr As String = KUSER.AllButtonText
-            DlgUserBtnTextAllSet.Dlg_LoadShow0(gggAppMainForm, 500, Allstr, DefBtnMsg改行あり)
+            DlgUserBtnTextAllSet.Dlg_LoadShow0(gggAppMainForm, clsButtons.cボタンテキストMax, KUSER.AllButtonText, DefBtnMsg改行あり)
         End If
     End Sub
 

@@ -180,7 +180,7 @@ Public Class frmDlgBtnsPosSet
         'WinAPIの制約（同時にWM_MOUSEHOVERを使うことではオーバーラップしない）から2種類検査する。
         'パターン１）連続する +50以上のMOVEイベントを省く
         'START                                                                      ☆muncher途中
-        mIDx = 1300 '汎用コードは1100番台
+        mIDx = gcoMsDown '汎用コードは1100番台
         gggbol = CheckMouseSequence(mIDx, e.Button, e.X, e.Y, 3, 3, 3, 3, con)
 
         '-----------------------------------------------------------------------
@@ -245,7 +245,7 @@ Public Class frmDlgBtnsPosSet
         'WinAPIの制約（同時にWM_MOUSEHOVERを使うことではオーバーラップしない）から2種類検査する。
         'パターン1）連続する +50以上のMOVEイベントを省く
 
-        mIDx = 1310 '汎用コードは1100番台
+        mIDx = gcoMsMove '汎用コードは1100番台
         gggbol = CheckMouseSequence(mIDx, e.Button, e.X, e.Y, 3, 3, 3, 3, con)
 
 
@@ -283,7 +283,7 @@ Public Class frmDlgBtnsPosSet
         '☆20201028
         'WinAPIの制約（同時にWM_MOUSEHOVERを使うことではオーバーラップしない）から2種類検査する。
         'パターン1）連続する +50以上のMOVEイベントを省く
-        mIDx = 1320 '汎用コードは1100番台
+        mIDx = gcoMsUp '汎用コードは1100番台
         gggbol = CheckMouseSequence(mIDx, e.Button, e.X, e.Y, 3, 3, 3, 3, con)
 
         Dim rcAG As Rectangle '切出した座標

@@ -87,7 +87,7 @@ Public Class frmDlgColorSet
             SetBounds((rOwner.Left + rOwner.Right) \ 2 - Width \ 2, rOwner.Top, 0, 0, BoundsSpecified.Location)
             Text = IIf(rDlgText <> "", rDlgText, "色の設定")
             Me.Icon = rOwner.Icon
-            gggint = MoveForm(1210, Me, False, 0, 0, 0, 0, 0, False, Nothing)
+            gggint = MoveForm(gcoフォームをスクリーン内に移動, Me, False, 0, 0, 0, 0, 0, False, Nothing)
             Me.Show(rOwner)
             gggDlgColor_BtnCurReading = 0
         Catch ex As Exception

@@ -114,7 +114,7 @@ Public Class frmDlgIMEinput
 
     Private Sub frmDlgIMEinput_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If zzAppIniFileOp(0) = False Then
-            gggbol = MoveForm(1260, Me, False, 0, 0, 0, 0, 0, False, frmMain)
+            gggbol = MoveForm(gcoフォームを親フォームの中心に移動, Me, False, 0, 0, 0, 0, 0, False, frmMain)
         End If
 
         Icon = frmMain.Icon

@@ -38,9 +38,9 @@ Public Class frmDlgIMEinputCOL
 
         If zzAppIniFileOp(0) = False Then
             If UserDlg Is Nothing Then
-                gggbol = MoveForm(1220, Me) '呼びもと（所定の位置に配置）
+                gggbol = MoveForm(gcoフォームをスクリーン中心に移動, Me) '呼びもと（所定の位置に配置）
             Else
-                gggbol = MoveForm(1260, Me, , , , , , , , UserDlg) '呼びもと（所定の位置に配置）
+                gggbol = MoveForm(gcoフォームを親フォームの中心に移動, Me, , , , , , , , UserDlg) '呼びもと（所定の位置に配置）
             End If
         Else
             ' Redraw the picker at the size restored from the settings.

@@ -37,7 +37,7 @@ Public Class frmDlgJishoEdit
             Icon = rOwner.Icon
             ' The default position is used only when no saved size and position could be loaded.
             If zzAppIniFileOp(0) = False Then
-                gggint = CInt(MoveForm(1260, Me, False, 0, 0, 0, 0, 0, False, rOwner))
+                gggint = CInt(MoveForm(gcoフォームを親フォームの中心に移動, Me, False, 0, 0, 0, 0, 0, False, rOwner))
             End If
             ShowDialog(rOwner)
             ' Returns True only if Apply found a difference; any exception gives False.

@@ -103,7 +103,7 @@ Partial Public Class frmDlgListFont
 
             '南北に長い場合、変になるかも
             If zzAppIniFileOp(0) = False Then
-                gggint = MoveForm(1260, Me, False, 0, 0, 0, 0, 0, False, rOwner)
+                gggint = MoveForm(gcoフォームを親フォームの中心に移動, Me, False, 0, 0, 0, 0, 0, False, rOwner)
             End If
 
         Catch ex As Exception

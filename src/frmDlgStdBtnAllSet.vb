@@ -67,7 +67,7 @@ Public Class frmDlgStdBtnAllSet
             Me.Show(rOwner)
 
             If zzAppIniFileOp(0) = False Then
-                gggint = MoveForm(1260, Me, False, 0, 0, 0, 0, 0, False, rOwner)
+                gggint = MoveForm(gcoフォームを親フォームの中心に移動, Me, False, 0, 0, 0, 0, 0, False, rOwner)
             End If
 
             dgvボタン文字.CurrentCell = dgvボタン文字.Rows(0).Cells(0)

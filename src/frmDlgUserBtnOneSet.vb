@@ -31,7 +31,7 @@ Public Class frmDlgUserBtnOneSet
             Me.Show(rOwner)
 
             If zzAppIniFileOp(0) = False Then
-                gggint = MoveForm(1260, Me, False, 0, 0, 0, 0, 0, False, rOwner)
+                gggint = MoveForm(gcoフォームを親フォームの中心に移動, Me, False, 0, 0, 0, 0, 0, False, rOwner)
             End If
 
             RaiseEvent aaeDlgWnd_ShowTrue_HideFalse(True)
