@@ -239,8 +239,7 @@ Module 五basCOM
     End Function
 
     Public Function GetWordPadPath() As String
-        Dim s As String = "c:\Program Files\Windows NT\Accessories\wordpad.exe"
-        Return s
+        Return "c:\Program Files\Windows NT\Accessories\wordpad.exe"
     End Function
 
 
@@ -450,9 +449,7 @@ Module 五basCOM
         Try
             Dim style As FontStyle = FontStyle.Regular
             gggbol = aaggFontStyle_FontProp_ExChange(1, style, rBold, rItalic, rUnderline, rStrikeout)
-            gggbol = ChangeControlFontStyled(Cont, フォント名, フォントサイズ, style)
-
-            Return gggbol
+            Return ChangeControlFontStyled(Cont, フォント名, フォントサイズ, style)
         Catch ex As Exception
             MsgBox("ERROR in 五basCOM.Ⅹコントロールフォント変更()" & vbCrLf & ex.ToString)
         End Try
@@ -538,8 +535,7 @@ Module 五basCOM
     Public Function ChangeControlFontName(ByRef Cont As Control, フォント名 As String, フォントサイズ As Single) As Boolean
         Try
             Dim style As FontStyle = Cont.Font.Style
-            Dim newFont As New Font(フォント名, フォントサイズ, style)
-            Cont.Font = newFont
+            Cont.Font = New Font(フォント名, フォントサイズ, style)
             Cont.Refresh()
             Return True
 
@@ -571,8 +567,7 @@ Module 五basCOM
                 End If
             End With
 
-            Dim newFont As New Font(フォント名, フォントサイズ, style)
-            Cont.Font = newFont
+            Cont.Font = New Font(フォント名, フォントサイズ, style)
             Cont.Refresh()
             Return True
 
@@ -585,8 +580,7 @@ Module 五basCOM
 
     Public Function ChangeControlFontStyled(ByRef Cont As Control, フォント名 As String, フォントサイズ As Single, フォントFontStyle As System.Drawing.FontStyle) As Boolean
         Try
-            Dim newFont As New Font(フォント名, フォントサイズ, フォントFontStyle)
-            Cont.Font = newFont
+            Cont.Font = New Font(フォント名, フォントサイズ, フォントFontStyle)
             Cont.Refresh()
             Return True
 
@@ -986,7 +980,7 @@ Module 五basCOM
     ''' </summary>
     Public Function CanMoveForm(ByRef f As Form) As Boolean
         If f Is Nothing Then Return False
-        Dim BorderNone As Boolean = CBool(f.FormBorderStyle = FormBorderStyle.None And f.ControlBox = False)
+        Dim BorderNone As Boolean = f.FormBorderStyle = FormBorderStyle.None And f.ControlBox = False
 
         Select Case f.MdiParent IsNot Nothing Or f.WindowState <> FormWindowState.Normal Or BorderNone
             Case True
@@ -1220,8 +1214,7 @@ Module 五basCOM
                                 wTextANSI = s
                                 ' e.X and e.Y are screen coordinates, so they are converted to the
                                 ' control's client area.
-                                Dim case1 As Point = New Point(e.X, e.Y)
-                                Dim dp As Point = UkeCont.PointToClient(case1)
+                                Dim dp As Point = UkeCont.PointToClient(New Point(e.X, e.Y))
                                 wDrpX_inControl = dp.X
                                 wDrpY_inControl = dp.Y
                             End If
@@ -1249,7 +1242,7 @@ Module 五basCOM
     ''' "-1" and "2x" give True.
     ''' </summary>
     Public Function aaggBoolFromStr(ByRef s As String) As Boolean
-        Return Not CBool(Val(s) = 0)
+        Return Not (Val(s) = 0)
     End Function
 
     '■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■
@@ -1260,10 +1253,8 @@ Module 五basCOM
     Public Function ReadTextFile(rPathFile As String) As String
         ' Returns "" on any failure, the same as for an empty file. Encoding.Default is the system
         ' ANSI code page.
-        Dim s As String
         Try
-            s = My.Computer.FileSystem.ReadAllText(rPathFile, System.Text.Encoding.Default)
-            Return s
+            Return My.Computer.FileSystem.ReadAllText(rPathFile, System.Text.Encoding.Default)
         Catch ex As Exception
             Return ""
         End Try
@@ -1430,7 +1421,7 @@ Module 五basCOM
             d = QuoteString(d)
         End If
         Dim task As String = Shell(QuoteString(f) & " " & d, AppWinStyle.NormalFocus)
-        Return CBool(task <> "")
+        Return task <> ""
     End Function
     ''' <summary>
     ''' Always returns False, so callers can return its result directly. Empty defaults are written
@@ -1647,8 +1638,7 @@ Module 五basCOM
 
     Public Function GetFullFilePath(rPath As String) As String
         Try
-            Dim fi As IO.FileInfo = My.Computer.FileSystem.GetFileInfo(rPath)
-            Return fi.FullName
+            Return My.Computer.FileSystem.GetFileInfo(rPath).FullName
         Catch ex As Exception
             MsgBox(DoubleNewLine & ex.ToString)
 
@@ -1744,8 +1734,7 @@ Module 五basCOM
         '■■　文の置換　置き換え後が置き換え前と同じ文字数のもの
         Dim bol As Boolean = False
         Dim llen As Integer = Len(oldstr)
-        Dim i As Integer = Len(newStr)
-        If llen <> i Or llen < 1 Then Return bol
+        If llen <> Len(newStr) Or llen < 1 Then Return bol
         If Len(wStr) < 1 Or llen > Len(wStr) Then Return bol
 
         '■
@@ -2185,8 +2174,7 @@ Module 五basCOM
         If lIndex >= 0 Then
 
             ' マウスの位置をクライアント座標に変換
-            Dim pos As Point = Cursor.Position
-            Dim p As Point = lst.PointToClient(pos)
+            Dim p As Point = lst.PointToClient(Cursor.Position)
             ' マウスがあるリスト
             If lst.GetItemRectangle(lIndex).Contains(p.X, p.Y) Then
 
@@ -2568,8 +2556,7 @@ Module 五basCOM
     ''' XOR with &amp;HFFFFFF flips each channel: &amp;H336699 becomes &amp;HCC9966.
     ''' </summary>
     Public Function InvertColor(rColor As Integer) As Integer
-        Dim c As Integer = ToColorLong(rColor)
-        Return ClampInt(0, &HFFFFFF, CInt(&HFFFFFFL Xor c))
+        Return ClampInt(0, &HFFFFFF, CInt(&HFFFFFFL Xor ToColorLong(rColor)))
     End Function
 
     Public Function ToColorLong(ColorValOrIndex As Integer) As Integer
@@ -2668,10 +2655,8 @@ Module 五basCOM
     Public Function GetControlOffset(MainControl As Control, SubControl As Control, ByRef wSiftX As Integer, ByRef wSiftY As Integer) As Boolean
         If MainControl Is Nothing Then Return False
         If SubControl Is Nothing Then Return False
-        Dim p1 As New Point(0, 0)
-        Dim p2 As New Point(0, 0)
-        Dim mainPos As Point = MainControl.PointToScreen(p1)
-        Dim subPos As Point = SubControl.PointToScreen(p2)
+        Dim mainPos As Point = MainControl.PointToScreen(New Point(0, 0))
+        Dim subPos As Point = SubControl.PointToScreen(New Point(0, 0))
         wSiftX = subPos.X - mainPos.X
         wSiftY = subPos.Y - mainPos.Y
         Return True

@@ -513,8 +513,7 @@ Public Class clsButtons
     Friend Function FontNewSet_Use_SysDlg() As Boolean
         Dim waa As Boolean = False
         Dim dlg As New FontDialog
-        Dim rr As DialogResult = dlg.ShowDialog()
-        If rr = DialogResult.OK Then
+        If dlg.ShowDialog() = DialogResult.OK Then
             With dlg.Font
                 gggbol = FontGetSet(1, .Name, Nothing, .Bold)
             End With
@@ -1029,8 +1028,7 @@ Public Class clsButtons
             Next
             ' The event carries the full new string and is raised only when some cell changed.
             If bb Then
-                Dim EnabledsStr As String = CellEnabled
-                RaiseEvent CellEnabledChanged(EnabledsStr)
+                RaiseEvent CellEnabledChanged(CellEnabled)
             End If
         End Set
     End Property
@@ -1085,8 +1083,7 @@ Public Class clsButtons
                 End With
             Next
             If bb Then
-                Dim VisiblesStr As String = CellVisible
-                RaiseEvent CellVisibleChanged(VisiblesStr)
+                RaiseEvent CellVisibleChanged(CellVisible)
             End If
         End Set
     End Property
@@ -1133,21 +1130,21 @@ Public Class clsButtons
 
                 ' Size 50 falls between s2 and s3 and returns 2; anything up to 40 returns 0.
                 Select Case SizeOrIndex
-                    Case > CInt(s4) : Return 4
-                    Case > CInt(s3) : Return 3
-                    Case > CInt(s2) : Return 2
-                    Case > CInt(s1) : Return 1
+                    Case > s4 : Return 4
+                    Case > s3 : Return 3
+                    Case > s2 : Return 2
+                    Case > s1 : Return 1
                     Case Else : Return 0
                 End Select
             Case Else  'フォント基本倍率パーセント%
                 ' Index k returns the top of bucket k, so index 2 gives 53; any index outside 1 to
                 ' 4 gives 40.
                 Select Case SizeOrIndex
-                    Case 4 : Return CInt(s5)
-                    Case 3 : Return CInt(s4)
-                    Case 2 : Return CInt(s3)
-                    Case 1 : Return CInt(s2)
-                    Case Else : Return CInt(s1)
+                    Case 4 : Return s5
+                    Case 3 : Return s4
+                    Case 2 : Return s3
+                    Case 1 : Return s2
+                    Case Else : Return s1
                 End Select
         End Select
     End Function
@@ -1322,8 +1319,7 @@ Public Class clsButtons
                     ' down and only raises StaticBtnClickInDownState.
                     If (idx = mCurBtn) And mButtonPushOnlyOneSelect Then
                         '選択状態してあるボタンを再度ボタンを押した時のイベント
-                        Dim s As String = .text
-                        RaiseEvent StaticBtnClickInDownState(idx, s)
+                        RaiseEvent StaticBtnClickInDownState(idx, .text)
                         Exit Sub
                     End If
                     ' Clearing the current button makes the MouseUp that follows this release do

@@ -683,8 +683,7 @@ Public Class clsPatapata
 
             ' Keeps the selection frame on the cell being edited after the cells move.
             If DlgStdBtnAllSet IsNot Nothing Then
-                Dim dlgBtnsKey As String = DlgStdBtnAllSet.CurKey()
-                aaf選択枠サイズセット_STD_KEYS(dlgBtnsKey, 0, 0)
+                aaf選択枠サイズセット_STD_KEYS(DlgStdBtnAllSet.CurKey(), 0, 0)
             End If
 
             Dim SP2 As Integer = Kひらかな.SpaceCurValXY

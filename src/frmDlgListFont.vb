@@ -137,10 +137,8 @@ Partial Public Class frmDlgListFont
 
     'フォームのサイズや位置関係の処理
     Private Function zzAppIniFileOp(Load_0_QueryUnload_1_Resize_2_DoIniSave_3 As Long) As Boolean
-        Dim wb As Boolean
         If gggAppIniFile Is Nothing Then : Return False : End If
-        wb = gggAppIniFile.aaAppIniFileOp_フォームサイズと位置だけ_共通処理(CInt(Load_0_QueryUnload_1_Resize_2_DoIniSave_3), Me, "固有の識別文")
-        Return wb
+        Return gggAppIniFile.aaAppIniFileOp_フォームサイズと位置だけ_共通処理(CInt(Load_0_QueryUnload_1_Resize_2_DoIniSave_3), Me, "固有の識別文")
     End Function
 
 
@@ -159,8 +157,7 @@ Partial Public Class frmDlgListFont
         ' Text that is not a number gives Val = 0. That value, like any size below 8, becomes 11.
         If wSiz < 8 Then : wSiz = 11 : End If
         Dim tmpFSTY As System.Drawing.FontStyle = lblSmpUP.Font.Style
-        Dim wbol As Boolean = chk太字.Checked
-        tmpFSTY = tmpFSTY Or IIf(wbol, FontStyle.Bold, FontStyle.Regular)
+        tmpFSTY = tmpFSTY Or IIf(chk太字.Checked, FontStyle.Bold, FontStyle.Regular)
         lblSmpUP.Font = New System.Drawing.Font(lblSmpUP.Font.FontFamily, wSiz, tmpFSTY)
     End Sub
 
